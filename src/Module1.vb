@@ -166,7 +166,13 @@ Friend Module Module1
     Public Const MaxMFC As Integer = 32
     Public DMFC() As DMFC_Para
 
-    Public Declare Function GetTickCount Lib "kernel32" () As Integer
+    ''' <summary>
+    ''' Milliseconds since the system started, the count that kernel32's GetTickCount gives; the kernel32
+    ''' Declare is not to be had under Mono.
+    ''' </summary>
+    Public Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
 
     Public Declare Function FindWindow Lib "user32" _
     Alias "FindWindowA" (ByVal IpClassName As String, ByVal IpWindowName As String) As Long
