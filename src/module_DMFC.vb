@@ -137,7 +137,7 @@ Module module_DMFC
                 DMFC_Send(i, "R", "21", "", True) 'Find TagName
 
                 If RevAdd <= 0 Then
-                    DMFC(RevAdd).Ready = False
+                    DMFC(i).Ready = False
                 Else
                     DMFC(RevAdd).Ready = True
                     DMFC_Send(RevAdd, "R", ID_SelectSetpointSource, "", True)
