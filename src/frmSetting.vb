@@ -31,10 +31,10 @@ Public Class frmSetting
         ' Selection matches only when CStr(BaudRate) equals one of these item strings exactly.
         cmbDMFCBaudrate.SelectedItem = CStr(DMFC_S_Para.BaudRate)
         ' Setting Checked raises chkSaveLog_CheckedChanged when the value changes. That handler
-        ' copies the interval box, which still holds its designer value here, into
-        ' DMFC_S_Para.SaveDataInterval and writes COMS.cfg before the next line reads it.
-        chkSaveLog.Checked = DMFC_S_Para.SaveDataOn
+        ' copies the interval box into DMFC_S_Para.SaveDataInterval and writes COMS.cfg, so the
+        ' box must hold the saved interval first.
         txtSaveInterval.Value = DMFC_S_Para.SaveDataInterval
+        chkSaveLog.Checked = DMFC_S_Para.SaveDataOn
 
         cmbADDRange.Items.Clear()
         cmbADDRange.Items.Add("1~32")
@@ -508,7 +508,7 @@ Public Class frmSetting
     End Sub
 
     Private Sub cmbTargetAddress_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbTargetAddress.SelectedIndexChanged
-
+        TargetIndex = CInt(cmbTargetAddress.SelectedItem)
     End Sub
 
 
