@@ -80,7 +80,6 @@ Public Class frmMain
         plotDMFC.XAxis.Span = DMFC_User_Para.XSpan
         plotDMFC.YAxis.Min = 0
         plotDMFC.YAxis.Span = DMFC(CurrIndex).MaxFlow * DMFC_User_Para.YMargine / 100
-        plotDMFC.Invalidate()
     End Sub
 
     ''' <summary>
