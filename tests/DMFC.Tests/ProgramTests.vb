@@ -112,9 +112,10 @@ Public Class ProgramTests
             App.InSetting(Sub(f)
                               App.OnUi(Sub() f.txtAlarm.Clear())
                               App.StartResearch("/dev/ttyUSB7", Broadcast:=True)
-                              Assert.StartsWith(Chr(2) & "FFDR21", Port.ReadTo(Chr(3)))
-                              ' The checksum of 01R21BAD00 is 31, not 00.
+                              Dim Request As String = Port.ReadTo(Chr(3))
+                              ' The checksum of 01R21BAD00 is 17, not 00. It goes back at once, within the 200 ms wait.
                               Port.Write(Chr(2) & "01R21BAD0000" & Chr(3))
+                              Assert.StartsWith(Chr(2) & "FFDR21", Request)
                               App.WaitFor(Function() f.cmdExit.Enabled)
                               Assert.Contains("Check Sum Error!", App.OnUi(Function() f.txtAlarm.Text))
                               Assert.Equal("Check Sum Error!", App.OnUi(Function() App.Main.lblStatusDMFC.Text))
@@ -175,7 +176,7 @@ Public Class ProgramTests
         Assert.InRange(App.OnUi(Function() Plot.Channels(0).Points.Count), 2, 5)
         Assert.InRange(App.OnUi(Function() Plot.Channels(0).Points.Last().Y), 90.0F, 110.0F)
         App.OnUi(Sub() App.Main.cmbAddress.SelectedIndex = 1)
-        Thread.Sleep(1500)
+        App.WaitFor(Function() Plot.Channels(0).Points.Count > 0, 5)
         Assert.Equal("ADD:03", App.OnUi(Function() Plot.Channels(0).Name))
         Assert.InRange(App.OnUi(Function() Plot.Channels(0).Points.Last().Y), 270.0F, 330.0F)
         Assert.Equal(1000.0 * Global.DMFC.Module1.DMFC_User_Para.YMargine / 100, App.OnUi(Function() Plot.YAxis.Span))
