@@ -19,7 +19,7 @@ Public Class Device
     End Sub
 
     ''' <summary>
-    ''' The reply to a request (without STX and ETX), or "" when the checksum is wrong, the frame is for
+    ''' The reply to a request given without its STX and ETX, or "" when the checksum is wrong, the frame is for
     ''' another address or the mode is "W" (write and go on). A reply comes from the address the device had
     ''' when asked: STX, address, mode, command, data, status, checksum, ETX.
     ''' </summary>
