@@ -181,13 +181,16 @@ Public Class frmSetting
         Dim fnum As Integer
         Dim number() As Integer
 
-        DMFC_S_Para.COM = cmbDMFCCOM.SelectedItem.ToString
+        ' A port or baud rate that is not in its list, as on a first start, keeps its saved value.
+        If cmbDMFCCOM.SelectedItem IsNot Nothing Then DMFC_S_Para.COM = cmbDMFCCOM.SelectedItem.ToString
 
-        ' The user is warned when the baud rate changes, but the new rate is saved anyway.
-        If DMFC_S_Para.BaudRate <> CInt(cmbDMFCBaudrate.SelectedItem.ToString) Then
-            MsgBox("You must Re-search!", MsgBoxStyle.Critical)
+        If cmbDMFCBaudrate.SelectedItem IsNot Nothing Then
+            ' The user is warned when the baud rate changes, but the new rate is saved anyway.
+            If DMFC_S_Para.BaudRate <> CInt(cmbDMFCBaudrate.SelectedItem.ToString) Then
+                MsgBox("You must Re-search!", MsgBoxStyle.Critical)
+            End If
+            DMFC_S_Para.BaudRate = CInt(cmbDMFCBaudrate.SelectedItem.ToString)
         End If
-        DMFC_S_Para.BaudRate = CInt(cmbDMFCBaudrate.SelectedItem.ToString)
 
         'Write DMFC Config to Hard Disk
         fnum = FreeFile()

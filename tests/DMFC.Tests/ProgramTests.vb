@@ -38,6 +38,12 @@ Public Class ProgramTests
                           App.Research("/dev/ttyUSB9")
                           App.OnUi(Sub() f.btnChangePort.PerformClick())
                           Assert.False(App.OnUi(Function() f.btnNewAddress.Enabled))
+                          ' No port chosen, as on a first start when the saved port is not in the list.
+                          App.OnUi(Sub()
+                                       f.cmbDMFCCOM.SelectedIndex = -1
+                                       f.btnChangePort.PerformClick()
+                                   End Sub)
+                          Assert.Equal("/dev/ttyUSB9", Global.DMFC.Module1.DMFC_S_Para.COM)
                       End Sub)
     End Sub
 
