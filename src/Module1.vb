@@ -258,7 +258,7 @@ Friend Module Module1
                         End Select
 
                     Else
-                        TempS = TempS & ",0.0,0.0"
+                        TempS = TempS & ",0.0,0.0,0.0,0.0"
                     End If
                 End If
             Next

@@ -174,6 +174,32 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub ALogRowKeepsFourColumnsForADeviceWhoseMaxFlowWasNotRead()
+        Dim Before = IO.Directory.GetFiles(ProgramFixture.Folder & "LogData")
+        Using Port As New IO.Ports.SerialPort(ProgramFixture.TestEnd, 38400)
+            Port.ReadTimeout = 5000
+            Port.Open()
+            App.InSetting(Sub(f)
+                              App.StartResearch("/dev/ttyUSB7", Broadcast:=True)
+                              Port.ReadTo(Chr(3))
+                              ' Address 2 answers the tag-name read (checksum 54) and nothing after it.
+                              Port.Write(Chr(2) & "02R21SLOW0054" & Chr(3))
+                              App.WaitFor(Function() f.cmdExit.Enabled)
+                              App.OnUi(Sub()
+                                           f.txtSaveInterval.Value = 1
+                                           f.chkSaveLog.Checked = True
+                                       End Sub)
+                          End Sub)
+            Thread.Sleep(3500)
+            App.InSetting(Sub(f) App.OnUi(Sub() f.chkSaveLog.Checked = False))
+        End Using
+        Dim Rows = IO.File.ReadAllLines(IO.Directory.GetFiles(ProgramFixture.Folder & "LogData").Except(Before).Single())
+        Assert.Equal("Date,Time,SLOW:PV,SLOW:SV,SLOW:INT Time,SLOW:INT Flow", Rows(0))
+        Assert.InRange(Rows.Length, 2, 6)
+        Assert.All(Rows.Skip(1), Sub(Row) Assert.Equal(6, Row.Split(","c).Length))
+    End Sub
+
+    <Fact>
     Public Sub ThePlotShowsTheFlowOfTheDeviceChosenInTheAddressList()
         Dim Plot = App.Main.plotDMFC
         App.InSetting(Sub(f) App.Research("/dev/ttyUSB9"))
