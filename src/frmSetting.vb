@@ -242,7 +242,7 @@ Public Class frmSetting
     Private Sub UpdateInfo2()
         'Update DMFC information
 
-        If DMFC(TargetIndex).Baudrate > 0 Then
+        If DMFC(TargetIndex).Baudrate >= 0 Then
             cmbBaudrate.SelectedIndex = CInt(DMFC(TargetIndex).Baudrate)
         End If
 
