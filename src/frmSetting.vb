@@ -166,7 +166,8 @@ Public Class frmSetting
                         End If
 
                     Catch csv_data
-                        Exit Function
+                        ' A malformed line is skipped, and the lines after it are still read.
+                        Continue Do
                     End Try
                 Loop
             End Using
