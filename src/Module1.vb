@@ -186,9 +186,10 @@ Friend Module Module1
         Dim CurrTime As Integer
         CurrTime = GetTickCount()
         ' The Do ... Loop While form runs DoEvents at least once, even when X is zero or negative.
+        ' The elapsed time is taken modulo 2^32, so it stays right when the tick count wraps.
         Do
             Application.DoEvents()
-        Loop While (GetTickCount() - CurrTime) <= X
+        Loop While ((CLng(GetTickCount()) - CurrTime) And &HFFFFFFFFL) <= X
     End Sub
 
 
