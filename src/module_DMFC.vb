@@ -486,7 +486,7 @@ SendError:
                 DMFC(DADD).ComfileTime = IIf(Var <> "", Var, DMFC(DADD).ComfileTime)
             Case Else
                 str = "NO such command!"
-                Return (False)
+                Return (str)
         End Select
 
         Return ""
