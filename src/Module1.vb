@@ -174,6 +174,14 @@ Friend Module Module1
         Return Environment.TickCount
     End Function
 
+    ''' <summary>
+    ''' Milliseconds from the tick count Start to now, taken modulo 2^32, so they stay right when the tick
+    ''' count wraps between the two.
+    ''' </summary>
+    Public Function TicksSince(ByVal Start As Integer) As Long
+        Return (CLng(GetTickCount()) - Start) And &HFFFFFFFFL
+    End Function
+
     Public Declare Function FindWindow Lib "user32" _
     Alias "FindWindowA" (ByVal IpClassName As String, ByVal IpWindowName As String) As Long
 
@@ -186,10 +194,9 @@ Friend Module Module1
         Dim CurrTime As Integer
         CurrTime = GetTickCount()
         ' The Do ... Loop While form runs DoEvents at least once, even when X is zero or negative.
-        ' The elapsed time is taken modulo 2^32, so it stays right when the tick count wraps.
         Do
             Application.DoEvents()
-        Loop While ((CLng(GetTickCount()) - CurrTime) And &HFFFFFFFFL) <= X
+        Loop While TicksSince(CurrTime) <= X
     End Sub
 
 

@@ -76,7 +76,7 @@ Public Class frmMain
         CurrIndex = CShort(cmbAddress.SelectedItem)
         plotDMFC.ClearAllData()
         plotDMFC.Channels(0).Name = "ADD:" & cmbAddress.SelectedItem.ToString
-        plotDMFC.XAxis.Min = ((CLng(GetTickCount()) - StartTick) And &HFFFFFFFFL) / 60000
+        plotDMFC.XAxis.Min = TicksSince(StartTick) / 60000
         plotDMFC.XAxis.Span = DMFC_User_Para.XSpan
         plotDMFC.YAxis.Min = 0
         plotDMFC.YAxis.Span = DMFC(CurrIndex).MaxFlow * DMFC_User_Para.YMargine / 100
@@ -137,7 +137,7 @@ Public Class frmMain
             End If
         Next
         If DMFC(CurrIndex).Ready Then
-            plotDMFC.Channels(0).AddXY(((CLng(GetTickCount()) - StartTick) And &HFFFFFFFFL) / 60000, DMFC(CurrIndex).Flowrate)
+            plotDMFC.Channels(0).AddXY(TicksSince(StartTick) / 60000, DMFC(CurrIndex).Flowrate)
         End If
 
         If DMFC_S_Para.SaveDataOn Then
@@ -145,7 +145,7 @@ Public Class frmMain
                 WriteLogData(True)
                 LogStarted = True
                 LogTick = GetTickCount()
-            ElseIf ((CLng(GetTickCount()) - LogTick) And &HFFFFFFFFL) >= DMFC_S_Para.SaveDataInterval * 1000 Then
+            ElseIf TicksSince(LogTick) >= DMFC_S_Para.SaveDataInterval * 1000 Then
                 WriteLogData(False)
                 LogTick = GetTickCount()
             End If
