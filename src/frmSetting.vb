@@ -180,7 +180,6 @@ Public Class frmSetting
     Private Sub btnChangePort_Click(sender As System.Object, e As System.EventArgs) Handles btnChangePort.Click
 
         Dim fnum As Integer
-        Dim number() As Integer
 
         ' A port or baud rate that is not in its list, as on a first start, keeps its saved value.
         If cmbDMFCCOM.SelectedItem IsNot Nothing Then DMFC_S_Para.COM = cmbDMFCCOM.SelectedItem.ToString
@@ -199,9 +198,7 @@ Public Class frmSetting
         ' in every handler that saves communication settings.
         FileOpen(fnum, My.Application.Info.DirectoryPath & "\config\COMS.cfg", OpenMode.Binary, OpenAccess.Write)
         FilePut(fnum, DMFC_S_Para)
-        ReDim number(0)
-        number(0) = fnum
-        FileClose(number)
+        FileClose(fnum)
 
         ' Address and baud rate writes are enabled only when frmMain.cmbAddress holds exactly one
         ' item.
@@ -440,7 +437,6 @@ Public Class frmSetting
 
     Private Sub cmdExit_Click(sender As System.Object, e As System.EventArgs) Handles cmdExit.Click
         Dim fnum As Integer
-        Dim number() As Integer
 
         'Write DMFC Config to Hard Disk
         DMFC_S_Para.SaveDataOn = chkSaveLog.Checked
@@ -450,9 +446,7 @@ Public Class frmSetting
         FileOpen(fnum, My.Application.Info.DirectoryPath & "\config\COMS.cfg", OpenMode.Binary, OpenAccess.Write)
 
         FilePut(fnum, DMFC_S_Para)
-        ReDim number(0)
-        number(0) = fnum
-        FileClose(number)
+        FileClose(fnum)
 
         Me.Close()
     End Sub
@@ -478,13 +472,10 @@ Public Class frmSetting
 
 
         Dim fnum As Integer
-        Dim number() As Integer
         fnum = FreeFile()
         FileOpen(fnum, My.Application.Info.DirectoryPath & "\config\COMS.cfg", OpenMode.Binary, OpenAccess.Write)
         FilePut(fnum, DMFC_S_Para)
-        ReDim number(0)
-        number(0) = fnum
-        FileClose(number)
+        FileClose(fnum)
 
 
         ' Every profile is cleared first, so only devices found by this search are listed
@@ -519,7 +510,6 @@ Public Class frmSetting
     Private Sub txtSaveInterval_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtSaveInterval.KeyUp
         If e.KeyCode = Keys.Enter Then
             Dim fnum As Integer
-            Dim number() As Integer
 
             DMFC_S_Para.SaveDataOn = chkSaveLog.Checked
             DMFC_S_Para.SaveDataInterval = txtSaveInterval.Value.AsInteger
@@ -527,15 +517,12 @@ Public Class frmSetting
             fnum = FreeFile()
             FileOpen(fnum, My.Application.Info.DirectoryPath & "\config\COMS.cfg", OpenMode.Binary, OpenAccess.Write)
             FilePut(fnum, DMFC_S_Para)
-            ReDim number(0)
-            number(0) = fnum
-            FileClose(number)
+            FileClose(fnum)
         End If
     End Sub
 
     Private Sub chkSaveLog_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkSaveLog.CheckedChanged
         Dim fnum As Integer
-        Dim number() As Integer
 
         DMFC_S_Para.SaveDataOn = chkSaveLog.Checked
         DMFC_S_Para.SaveDataInterval = txtSaveInterval.Value.AsInteger
@@ -543,9 +530,7 @@ Public Class frmSetting
         fnum = FreeFile()
         FileOpen(fnum, My.Application.Info.DirectoryPath & "\config\COMS.cfg", OpenMode.Binary, OpenAccess.Write)
         FilePut(fnum, DMFC_S_Para)
-        ReDim number(0)
-        number(0) = fnum
-        FileClose(number)
+        FileClose(fnum)
     End Sub
 
     Private Sub btnW_Tagname_Click(sender As System.Object, e As System.EventArgs) Handles btnW_Tagname.Click
@@ -587,7 +572,6 @@ Public Class frmSetting
     Private Sub txtXRange_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtXRange.KeyUp
         If e.KeyCode = Keys.Enter Then
             Dim fnum As Integer
-            Dim number() As Integer
 
             ' Both chart values are saved together when Enter is pressed in either box, then
             ' ADD_Change is called to apply them.
@@ -597,9 +581,7 @@ Public Class frmSetting
             fnum = FreeFile()
             FileOpen(fnum, My.Application.Info.DirectoryPath & "\config\UserPara.cfg", OpenMode.Binary, OpenAccess.Write)
             FilePut(fnum, DMFC_User_Para)
-            ReDim number(0)
-            number(0) = fnum
-            FileClose(number)
+            FileClose(fnum)
 
             frmMain.ADD_Change()
 
@@ -615,7 +597,6 @@ Public Class frmSetting
     Private Sub txtYMargine_KeyUp(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtYMargine.KeyUp
         If e.KeyCode = Keys.Enter Then
             Dim fnum As Integer
-            Dim number() As Integer
 
             DMFC_User_Para.XSpan = CInt(txtXRange.Value)
             DMFC_User_Para.YMargine = CInt(txtYMargine.Value)
@@ -623,9 +604,7 @@ Public Class frmSetting
             fnum = FreeFile()
             FileOpen(fnum, My.Application.Info.DirectoryPath & "\config\UserPara.cfg", OpenMode.Binary, OpenAccess.Write)
             FilePut(fnum, DMFC_User_Para)
-            ReDim number(0)
-            number(0) = fnum
-            FileClose(number)
+            FileClose(fnum)
 
             frmMain.ADD_Change()
 
