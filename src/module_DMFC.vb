@@ -243,7 +243,6 @@ SendError:
     End Function
 
     Public Function DMFC_Solve(ByVal Rcv As String) As String
-        Dim str As String
         Dim cc As String
         Dim Var As String
         Dim mode As String
@@ -258,7 +257,6 @@ SendError:
         ' Status is stored before the checksum is compared, so a reply that fails the checksum
         ' still updates it.
         DMFC(DADD).Status = CInt("&H" & Mid(Rcv, Len(Rcv) - 4, 2))
-        str = ""
 
         ' A reply has no device-ID letter. Its layout is STX, two address digits, mode, two
         ' command digits, data, two status digits, two checksum digits, ETX. The checksum covers
@@ -272,9 +270,9 @@ SendError:
         ' An empty data field returns with no message and changes nothing but Status.
         If Var = "" Then Exit Function
         Select Case cc
-            Case ID_SelectSetpointSource, ID_SelectSetpointSource
+            Case ID_SelectSetpointSource
                 DMFC(DADD).SelectSource = CByte("&H" & Var)
-            Case ID_FlowOnOff, ID_FlowOnOff
+            Case ID_FlowOnOff
                 ' Address FF sets ValveOn on entries 0 to 32, so DMFC needs at least 33 entries.
                 If DADD = 255 Then
                     For i = 0 To 32
@@ -283,24 +281,24 @@ SendError:
                 Else
                     DMFC(DADD).ValveOn = CByte("&H" & Var)
                 End If
-            Case ID_Integration, ID_Integration
+            Case ID_Integration
                 DMFC(DADD).Int_State = CByte("&H" & Var)
-            Case ID_ReadUnitFlow, ID_ReadUnitFlow
+            Case ID_ReadUnitFlow
                 DMFC(DADD).Flowrate = HEXStrToSingle(Var)
-            Case ID_ReadPerFlow, ID_ReadPerFlow
+            Case ID_ReadPerFlow
                 DMFC(DADD).Flow_Per = HEXStrToSingle(Var)
             Case ID_Unit, "56"
                 DMFC(DADD).Unit = CByte("&H" & Var)
-            Case ID_MaxFlowrate, ID_MaxFlowrate, "67"
+            Case ID_MaxFlowrate, "67"
                 DMFC(DADD).MaxFlow = HEXStrToSingle(Var)
-            Case ID_IntTimeFlow, ID_IntTimeFlow
+            Case ID_IntTimeFlow
                 ' The data holds two 8-digit fields: the time as raw text, then the flow as a hex
                 ' float.
                 DMFC(DADD).Int_Time = Mid(Var, 1, 8)
                 DMFC(DADD).Int_Flow = HEXStrToSingle(Mid(Var, 9, 8))
-            Case ID_UnitFlowSetpoint, ID_UnitFlowSetpoint
+            Case ID_UnitFlowSetpoint
                 DMFC(DADD).Setpoint = HEXStrToSingle(Var)
-            Case ID_PerFlowSetpoint, ID_PerFlowSetpoint
+            Case ID_PerFlowSetpoint
                 DMFC(DADD).Setpoint_Per = HEXStrToSingle(Var)
             Case "0B", "5B"
                 DMFC(DADD).MFCorMFM = CByte("&H" & Var)
@@ -485,8 +483,7 @@ SendError:
             Case "F1"
                 DMFC(DADD).ComfileTime = IIf(Var <> "", Var, DMFC(DADD).ComfileTime)
             Case Else
-                str = "NO such command!"
-                Return (str)
+                Return ("NO such command!")
         End Select
 
         Return ""
