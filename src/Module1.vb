@@ -160,8 +160,7 @@ Friend Module Module1
     Public Const TimeOutmSec200 As Integer = 200
     Public CurrIndex As Short
     ''' <summary>
-    ''' The logging loops use the literal 32 rather than this constant, so changing it alone does
-    ''' not change how many controllers are logged.
+    ''' The logging loops run over the controllers 1 to MaxMFC.
     ''' </summary>
     Public Const MaxMFC As Integer = 32
     Public DMFC() As DMFC_Para
@@ -221,9 +220,9 @@ Friend Module Module1
         Dim TempTime As Double
         If Title = True Then
             TempS = "Date,Time"
-            ' Slots 1 through 32 are read, so DMFC() needs an upper bound of at least 32; slot 0
-            ' is never logged.
-            For ID = 1 To 32
+            ' Slots 1 through MaxMFC are read, so DMFC() needs an upper bound of at least MaxMFC;
+            ' slot 0 is never logged.
+            For ID = 1 To MaxMFC
                 ' The Ready flags must stay the same as when the header was written, otherwise
                 ' data columns no longer line up with their titles.
                 If DMFC(ID).Ready Then
@@ -238,7 +237,7 @@ Friend Module Module1
 
         ElseIf Title = False Then
             TempS = Format(Now.Date, "yyyyMMdd") & "," & Format(Now, "HH:mm:ss")
-            For ID = 1 To 32
+            For ID = 1 To MaxMFC
                 If DMFC(ID).Ready Then
                     If DMFC(ID).MaxFlow > 0 Then
                         ' Picks decimals from the magnitude of MaxFlow - 1, so exact powers of ten

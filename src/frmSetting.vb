@@ -55,8 +55,8 @@ Public Class frmSetting
 
         cmbTargetAddress.Items.Clear()
         cmbNewAddress.Items.Clear()
-        ' Target and new addresses are limited to 1..32 even when the search range is 1~254.
-        For i = 1 To 32
+        ' Target and new addresses are limited to 1..MaxAddress even when the search range is 1~254.
+        For i = 1 To MaxAddress
             cmbTargetAddress.Items.Add(Format(i, "00"))
             cmbNewAddress.Items.Add(Format(i, "00"))
         Next i
@@ -345,7 +345,7 @@ Public Class frmSetting
     End Sub
 
     Private Sub btnR_Maxflow_Click(sender As System.Object, e As System.EventArgs) Handles btnR_Maxflow.Click
-        module_DMFC.DMFC_Send(TargetIndex, "R", "07", "", True)
+        module_DMFC.DMFC_Send(TargetIndex, "R", ID_MaxFlowrate, "", True)
         txtMaxFlow.Value = DMFC(TargetIndex).MaxFlow
         lblRescaleMaxflow.Text = CalRescaleMaxFlow(TargetIndex)
     End Sub

@@ -110,7 +110,7 @@ Module module_DMFC
             cStop = 255
         Else
             cStart = 1
-            cStop = 32
+            cStop = MaxAddress
         End If
 
         StopFlag = False
@@ -223,7 +223,7 @@ Module module_DMFC
                 cb = GetTickCount()
                 Do
                     Application.DoEvents()
-                Loop Until GetTickCount - cb > 200 Or DMFC_S_Para.RFlag <> &H1
+                Loop Until GetTickCount - cb > TimeOutmSec200 Or DMFC_S_Para.RFlag <> &H1
             Else
                 DMFC_S_Para.RFlag = &H0
             End If
@@ -273,9 +273,10 @@ SendError:
             Case ID_SelectSetpointSource
                 DMFC(DADD).SelectSource = CByte("&H" & Var)
             Case ID_FlowOnOff
-                ' Address FF sets ValveOn on entries 0 to 32, so DMFC needs at least 33 entries.
+                ' Address FF sets ValveOn on entries 0 to MaxAddress, so DMFC needs at least
+                ' MaxAddress + 1 entries.
                 If DADD = 255 Then
-                    For i = 0 To 32
+                    For i = 0 To MaxAddress
                         DMFC(i).ValveOn = CByte("&H" & Var)
                     Next
                 Else
