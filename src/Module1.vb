@@ -217,7 +217,6 @@ Friend Module Module1
         ' data row. Rows append to SaveFileName, so it must already be set.
         Dim ID As Integer
         Dim TempS As String
-        Dim TempTime As Double
         If Title = True Then
             TempS = "Date,Time"
             ' Slots 1 through MaxMFC are read, so DMFC() needs an upper bound of at least MaxMFC;
@@ -244,8 +243,7 @@ Friend Module Module1
                         ' fall into the lower band. 5000 gives Int(3.70) = 3 and format "0"; 1000
                         ' gives Int(2.9996) = 2 and "0.0"; 100 gives 1 and "0.00"; 1.5 gives
                         ' Int(-0.30) = -1 and "0.000".
-                        TempTime = Int(Math.Log10(DMFC(ID).MaxFlow - 1))
-                        Select Case TempTime
+                        Select Case Int(Math.Log10(DMFC(ID).MaxFlow - 1))
                             Case 3, 4, 5
                                 ' Int_Time is split into its first two characters, a space, then
                                 ' three colon-separated pairs, so "01023045" becomes "01

@@ -128,7 +128,6 @@ Public Class frmSetting
     End Sub
 
     Private Function ReadGasFactor_2() As Boolean
-        Dim iRowPosition As Integer = 0
         Dim delim(1) As String
         delim(0) = ","
         delim(1) = vbTab
@@ -144,8 +143,6 @@ Public Class frmSetting
             GasInfo(i).Factor = 1
         Next i
 
-
-        iRowPosition = 1
 
         If My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\config\" & filename) Then
 
@@ -241,7 +238,7 @@ Public Class frmSetting
         'Update DMFC information
 
         If DMFC(TargetIndex).Baudrate >= 0 Then
-            cmbBaudrate.SelectedIndex = CInt(DMFC(TargetIndex).Baudrate)
+            cmbBaudrate.SelectedIndex = DMFC(TargetIndex).Baudrate
         End If
 
         If DMFC(TargetIndex).Address > 0 Then
@@ -275,13 +272,12 @@ Public Class frmSetting
     ''' factor leaves the result at 0, which shows as "0.0".
     ''' </summary>
     Private Function CalRescaleMaxFlow(ByVal index As Integer) As String
-        Dim temp_maxflow As Single = Nothing
+        Dim temp_maxflow As Single
 
 
         If DMFC(index).GasNumber > 0 Then
             If GasInfo(DMFC(index).GasNumber).Factor > 0 Then
-                temp_maxflow = DMFC(index).MaxFlow / GasInfo(CInt(DMFC(index).GasNumber)).Factor
-            Else
+                temp_maxflow = DMFC(index).MaxFlow / GasInfo(DMFC(index).GasNumber).Factor
             End If
         Else
             If DMFC(index).GasFactor > 0 Then

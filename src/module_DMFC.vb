@@ -93,9 +93,6 @@ Module module_DMFC
         Dim cStart As Integer
         Dim cStop As Integer
         Dim PGStart As Integer
-        Dim caddress() As Byte
-
-        ReDim caddress(0)
 
         frmMain.cmbAddress.Items.Clear()
         frmSetting.lstAddressList.Items.Clear()
