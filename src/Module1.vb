@@ -182,7 +182,7 @@ Friend Module Module1
     End Function
 
     Public Declare Function FindWindow Lib "user32" _
-    Alias "FindWindowA" (ByVal IpClassName As String, ByVal IpWindowName As String) As Long
+    Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Long
 
 
     ''' <summary>

@@ -10,7 +10,7 @@ Public Class frmSetting
     ''' </summary>
     Private TargetIndex As Int16
 
-    Private Sub frmPara_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSetting_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
 
 
@@ -133,7 +133,7 @@ Public Class frmSetting
         delim(1) = vbTab
         Const filename = "GasFactor.csv"
         Dim csv_line As String()
-        Dim csv_data As FileIO.MalformedLineException
+        Dim csv_error As FileIO.MalformedLineException
         ' All 151 slots start as "User Defined Gas" with factor 1, so gas numbers absent from the
         ' file still have a name and a usable factor.
         ReDim GasInfo(150)
@@ -162,7 +162,7 @@ Public Class frmSetting
                             GasInfo(CInt(csv_line(0))).Factor = CSng(csv_line(3))
                         End If
 
-                    Catch csv_data
+                    Catch csv_error
                         ' A malformed line is skipped, and the lines after it are still read.
                         Continue Do
                     End Try
@@ -530,11 +530,11 @@ Public Class frmSetting
     End Sub
 
     Private Sub btnW_Tagname_Click(sender As System.Object, e As System.EventArgs) Handles btnW_Tagname.Click
-        Dim hextxt As String
+        Dim tagtxt As String
         ' The tag is right-padded with spaces to exactly 16 characters. txtTagname.MaxLength = 16
         ' keeps the pad count from going negative.
-        hextxt = txtTagname.Text & StrDup(16 - Len(txtTagname.Text), " ")
-        module_DMFC.DMFC_Send(TargetIndex, "w", "21", hextxt, True)
+        tagtxt = txtTagname.Text & StrDup(16 - Len(txtTagname.Text), " ")
+        module_DMFC.DMFC_Send(TargetIndex, "w", "21", tagtxt, True)
         txtTagname.Text = DMFC(TargetIndex).TagName
     End Sub
 

@@ -92,13 +92,13 @@ Module module_DMFC
         Dim i As Short
         Dim cStart As Integer
         Dim cStop As Integer
-        Dim PGStart As Integer
+        Dim FoundCount As Integer
 
         frmMain.cmbAddress.Items.Clear()
         frmSetting.lstAddressList.Items.Clear()
         frmMain.plotDMFC.ClearAllData()
 
-        PGStart = 0
+        FoundCount = 0
 
         ' With JustOne, a profile search asks only broadcast address FF, for a single device on
         ' the bus.
@@ -148,7 +148,7 @@ Module module_DMFC
                     DMFC_Send(RevAdd, "R", ID_MaxFlowrate, "", True)
                     DMFC_Send(RevAdd, "R", "0B", "", True)
 
-                    PGStart = PGStart + 1
+                    FoundCount = FoundCount + 1
                     frmMain.plotDMFC.Channels(frmMain.plotDMFC.Channels.Count - 1).Name = "ADD:" & DMFC(RevAdd).Address
                     frmMain.cmbAddress.Items.Add(Format(RevAdd, "00"))
 
@@ -162,7 +162,7 @@ Module module_DMFC
             End If
         Next
 
-        If PGStart > 0 Then
+        If FoundCount > 0 Then
             SearchDevice = True
             DMFC_S_Para.SysReady = True
         Else
@@ -177,7 +177,7 @@ Module module_DMFC
 
     Function DMFC_Send(ByVal index As Integer, ByVal mode As String, ByVal ComStr As String, Optional ByVal Data As String = "", Optional ByVal fMain As Boolean = False) As Boolean
         Dim Tstr As String
-        Dim cb As Long
+        Dim SendTime As Long
 
         On Error GoTo SendError
         ' Returns False without sending when the port is closed.
@@ -217,10 +217,10 @@ Module module_DMFC
             ' change. Uppercase "W" clears RFlag and returns at once. Both "w" and "W" carry Data.
             If mode = "w" Or UCase(mode) = "R" Then
                 DMFC_S_Para.RFlag = &H1
-                cb = GetTickCount()
+                SendTime = GetTickCount()
                 Do
                     Application.DoEvents()
-                Loop Until GetTickCount - cb > TimeOutmSec200 Or DMFC_S_Para.RFlag <> &H1
+                Loop Until GetTickCount - SendTime > TimeOutmSec200 Or DMFC_S_Para.RFlag <> &H1
             Else
                 DMFC_S_Para.RFlag = &H0
             End If
